@@ -16,7 +16,7 @@ Partial Public Class FrmTop
     Friend WithEvents Label28 As System.Windows.Forms.Label
 
 
-    Private Sub Frm_View_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub Frm_View_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' CheckBox12 means interval capture is running; closing then needs confirmation, and
         ' answering No cancels the close before anything is disposed.
         If Me.CheckBox12.Checked Then
@@ -41,7 +41,7 @@ Partial Public Class FrmTop
         End If
     End Sub
 
-    Private Sub Frm_View_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub Frm_View_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         ReleaseGraph()
     End Sub
 
@@ -99,7 +99,7 @@ Partial Public Class FrmTop
     End Sub
     ' End Sub
 
-    Private Sub Frm_Main_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Frm_Main_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         frmMon = New FrmMonitor
         FrmMonitor.p_form = Me
@@ -456,6 +456,18 @@ Partial Public Class FrmTop
         DirectShowUtility.ReleaseInstance(Of DirectShowDefine.IGraphBuilder)(mGrp)
     End Sub
     ' End Sub
+
+    ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
+    '   キャプチャグラフを作成する（失敗したときは graph を Nothing にする）
+    ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
+    Private Sub CreateGraph(ByRef graph As DirectShowDefine.IGraphBuilder, ByVal pin As DirectShowDefine.IPin)
+        Try
+            mSmp = DirectShowUtility.BuildCaptureGraph(graph, pin)
+            mGrp = graph
+        Catch ex As Exception
+            DirectShowUtility.ReleaseInstance(graph)
+        End Try
+    End Sub
 
 
 #Region "最大・最小化の検地"

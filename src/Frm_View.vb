@@ -437,6 +437,17 @@ Public Class Frm_View
         ctrl = Nothing
         ReleaseInstance(mGrp)
     End Sub
+    ''' <summary>
+    ''' キャプチャグラフを作成する（失敗したときは graph を Nothing にする）
+    ''' </summary>
+    Private Sub CreateGraph(ByRef graph As DirectShowDefine.IGraphBuilder, ByVal pin As DirectShowDefine.IPin)
+        Try
+            mSmp = BuildCaptureGraph(graph, pin)
+            mGrp = graph
+        Catch ex As Exception
+            ReleaseInstance(graph)
+        End Try
+    End Sub
 
     ''' <summary>
     ''' 画面制御モジュールに移動:すべてのパラメータ変更
@@ -782,7 +793,7 @@ Public Class Frm_View
             Dim pos_place As Integer = get_place_pos()
 
             'イメージへのコンポーネント合成
-            compose_string(bmp, temp, str_camera, str_place, pos_timestamp, pos_camera, pos_place)
+            compose_string(bmp, temp, str_camera, str_place, pos_timestamp, pos_camera, pos_place, New BorderStruct, New BorderStruct, New BorderStruct)
 
             'モニタにイメージを新規表示
             Dim d_form As Frm_Image
@@ -858,7 +869,7 @@ Public Class Frm_View
             Dim pos_place As Integer = get_place_pos()
 
             'イメージへのコンポーネント合成
-            compose_string(bmp, temp, str_camera, str_place, pos_timestamp, pos_camera, pos_place)
+            compose_string(bmp, temp, str_camera, str_place, pos_timestamp, pos_camera, pos_place, New BorderStruct, New BorderStruct, New BorderStruct)
 
             Dim img_format As String = "JPG"
             If ComboBox1.SelectedIndex >= 0 Then
