@@ -531,7 +531,10 @@ Partial Public Class FrmTop
             ' The DIB rows come bottom-up, so the FlipY that follows turns the picture upright.
             ' The stride assumes packed 3-byte pixels with no row padding; GDI+ requires the
             ' stride to be a multiple of four, so 640 wide gives 1920 bytes per row.
-            result = New Bitmap(wh.Width, wh.Height, wh.Width * 3, Imaging.PixelFormat.Format24bppRgb, buffer)
+            ' The bitmap is copied out of the buffer, which is freed below.
+            Using frame As New Bitmap(wh.Width, wh.Height, wh.Width * 3, Imaging.PixelFormat.Format24bppRgb, buffer)
+                result = frame.Clone(New Rectangle(Point.Empty, wh), Imaging.PixelFormat.Format24bppRgb)
+            End Using
             result.RotateFlip(RotateFlipType.RotateNoneFlipY)
 
             fname = date2fname(d)
