@@ -529,12 +529,16 @@ Partial Public Class FrmTop
             Dim wh As System.Drawing.Size
             wh = DirectShowUtility.GetVideoSize(mGrp)
             ' The DIB rows come bottom-up, so the FlipY that follows turns the picture upright.
-            ' The stride assumes packed 3-byte pixels with no row padding; GDI+ requires the
-            ' stride to be a multiple of four, so 640 wide gives 1920 bytes per row.
-            ' The bitmap is copied out of the buffer, which is freed below.
-            Using frame As New Bitmap(wh.Width, wh.Height, wh.Width * 3, Imaging.PixelFormat.Format24bppRgb, buffer)
-                result = frame.Clone(New Rectangle(Point.Empty, wh), Imaging.PixelFormat.Format24bppRgb)
-            End Using
+            ' The buffer's rows are packed 3-byte pixels with no padding, so 640 wide gives 1920
+            ' bytes per row. The picture is copied out of the buffer, which is freed below.
+            result = New Bitmap(wh.Width, wh.Height, Imaging.PixelFormat.Format24bppRgb)
+            Dim bits As Imaging.BitmapData = result.LockBits(New Rectangle(Point.Empty, wh), Imaging.ImageLockMode.WriteOnly, Imaging.PixelFormat.Format24bppRgb)
+            Dim row(wh.Width * 3 - 1) As Byte
+            For y As Integer = 0 To wh.Height - 1
+                Marshal.Copy(IntPtr.Add(buffer, y * row.Length), row, 0, row.Length)
+                Marshal.Copy(row, 0, IntPtr.Add(bits.Scan0, y * bits.Stride), row.Length)
+            Next
+            result.UnlockBits(bits)
             result.RotateFlip(RotateFlipType.RotateNoneFlipY)
 
             fname = date2fname(d)

@@ -102,6 +102,11 @@ Public MustInherit Class ProgramTest
         Return Function() seen
     End Function
 
+    ''' <summary>Clicks a control that has no PerformClick, such as a Label.</summary>
+    Protected Shared Sub ClickOn(ByVal control As Control)
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(control, New Object() {EventArgs.Empty})
+    End Sub
+
     Protected Shared Function Answer(ByVal result As DialogResult) As Action(Of Form)
         Return Sub(f) f.DialogResult = result
     End Function
