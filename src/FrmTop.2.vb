@@ -147,7 +147,7 @@ Partial Public Class FrmTop
                                 ' 3
                             End If
                         Else
-                            save_image(bmp, path, Nothing, False, fname, extension)
+                            save_image(bmp, path, Nothing, False, fname, extension, quality)
                             save_flag = True
                         End If
                     Else
@@ -876,7 +876,7 @@ Partial Public Class FrmTop
 
         If ht Is Nothing = False Then
             ht.Item("_init_flag") = True
-            InitValue("ApplicationCurrentProfile") = ht
+            InitValue(ApplicationCurrentProfile) = ht
         Else
         End If
 

@@ -37,6 +37,7 @@ Public Class SnapTests
         Dim preview As Frm_Image = OpenForm(Of Frm_Image)()
         Assert.NotNull(preview)
         Assert.Equal(Path.GetFileNameWithoutExtension(files(0)), preview.Text)
+        Assert.Equal(New Size(480, 640), preview.PictureBox1.Image.Size)
         Assert.True(PumpUntil(Function() OpenForm(Of Frm_Image)() Is Nothing, 3000))
     End Sub
 
