@@ -117,10 +117,8 @@ Friend Class CapturePin
         Dim hr As Integer = receivePin.ReceiveConnection(Me, offer)
         If hr = StandIn.S_OK Then
             ConnectedPin = receivePin
-            ConnectedType = offer
-        Else
-            DeleteMediaType(offer)
         End If
+        DeleteMediaType(offer)
         Return hr
     End Function
 

@@ -12,8 +12,6 @@ Public Class FilterGraph
     Private owner As Control
     Private place As Rectangle
     Private state As Integer = WindowState.Normal
-    Private fullScreen As Integer
-    Private style As Integer
     Private WithEvents painter As Timer
 
     Public Function AddFilter(ByVal filter As IBaseFilter, ByVal name As String) As Integer Implements IGraphBuilder.AddFilter
@@ -72,7 +70,6 @@ Public Class FilterGraph
     End Function
 
     Public Function put_WindowStyle(ByVal style As Integer) As Integer Implements IVideoWindow.put_WindowStyle
-        Me.style = style
         Return StandIn.S_OK
     End Function
 
@@ -87,7 +84,6 @@ Public Class FilterGraph
     End Function
 
     Public Function put_FullScreenMode(ByVal fullScreen As Integer) As Integer Implements IVideoWindow.put_FullScreenMode
-        Me.fullScreen = fullScreen
         Return StandIn.S_OK
     End Function
 

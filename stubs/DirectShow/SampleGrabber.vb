@@ -105,7 +105,6 @@ Friend Class GrabberInputPin
         If ConnectedPin IsNot Nothing Then Return StandIn.VFW_E_ALREADY_CONNECTED
         If Not grabber.Accepts(mt) OrElse StandIn.VideoSize(mt).IsEmpty Then Return StandIn.VFW_E_TYPE_NOT_ACCEPTED
         ConnectedPin = connector
-        ConnectedType = mt
         grabber.FrameSize = StandIn.VideoSize(mt)
         Return StandIn.S_OK
     End Function

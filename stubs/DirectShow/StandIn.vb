@@ -105,7 +105,7 @@ Friend Class PinList
     End Function
 End Class
 
-''' <summary>A pin with a name and a direction that keeps the pin and media type it is connected with.</summary>
+''' <summary>A pin with a name and a direction that keeps the pin it is connected with.</summary>
 Public Class StandInPin
     Implements IPin
 
@@ -113,7 +113,6 @@ Public Class StandInPin
     Private ReadOnly name As String
     Private ReadOnly direction As PinDirection
     Protected ConnectedPin As IPin
-    Protected ConnectedType As AMMediaType
 
     Public Sub New(ByVal owner As StandInFilter, ByVal name As String, ByVal direction As PinDirection)
         Me.owner = owner
