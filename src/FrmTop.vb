@@ -305,6 +305,7 @@ Partial Public Class FrmTop
                 Dim key As String() = Me.get_config_keys()
 
                 If lib_common.read_ini_file(fn(cnt), key, no_ht) Then
+                    no_ht.Item("_file_flag") = True
                     If ht Is Nothing Then
                         ' ht stays Nothing when no profile file is found or none could be read.
                         ht = New Hashtable

@@ -120,6 +120,20 @@ Public Class ProfileTests
         Assert.Equal(0, CInt(top.ComboBox2.SelectedItem))
         Assert.Equal(0, ApplicationCurrentProfile)
 
+        ' A profile read from its file at start has that file deleted too.
+        WriteProfile(1)
+        top = Restart(top)
+        ShowDetailedSettings(top)
+        top.ComboBox2.SelectedItem = 1
+        Assert.Equal(1, ApplicationCurrentProfile)
+        seen = WhenModalOpens(Answer(DialogResult.Yes))
+        top.Button5.PerformClick()
+        Assert.Equal(ApplicationName, seen())
+        Assert.False(File.Exists(IniPath(1)))
+        top = Restart(top)
+        ShowDetailedSettings(top)
+        Assert.Equal(1, top.ComboBox2.Items.Count)
+
         seen = WhenModalOpens(Answer(DialogResult.Yes))
         top.Button5.PerformClick()
         Assert.Equal(ApplicationName, seen())
