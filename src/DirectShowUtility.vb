@@ -229,6 +229,23 @@ Public Module DirectShowUtility
         Return grabber
     End Function
 
+    ''' <summary>
+    ''' Copies a sample's RGB24 picture out of buffer into a new bitmap of that size, row for row
+    ''' (packed 3-byte pixels, no padding, so 640 wide is 1920 bytes a row), so the buffer can be
+    ''' freed afterwards.
+    ''' </summary>
+    Public Function CopyFrame(ByVal buffer As IntPtr, ByVal size As Size) As Bitmap
+        Dim result As New Bitmap(size.Width, size.Height, Imaging.PixelFormat.Format24bppRgb)
+        Dim bits As Imaging.BitmapData = result.LockBits(New Rectangle(Point.Empty, size), Imaging.ImageLockMode.WriteOnly, Imaging.PixelFormat.Format24bppRgb)
+        Dim row(size.Width * 3 - 1) As Byte
+        For y As Integer = 0 To size.Height - 1
+            Marshal.Copy(IntPtr.Add(buffer, y * row.Length), row, 0, row.Length)
+            Marshal.Copy(row, 0, IntPtr.Add(bits.Scan0, y * bits.Stride), row.Length)
+        Next
+        result.UnlockBits(bits)
+        Return result
+    End Function
+
     Public Function GetVideoSize(ByVal graph As IGraphBuilder) As Size
         Dim video As IBasicVideo = CType(graph, IBasicVideo)
         Dim width As Integer

@@ -43,6 +43,7 @@ Public Class FormBorderTest
         brush_foreground.Dispose()
         brush_background.Dispose()
         pen_border.Dispose()
+        g.Dispose()
     End Sub
 
     'おそらく PointsToPageUnits が各解像度を吸収してくれていると思う
@@ -182,6 +183,8 @@ Public Class FormBorderTest
         border_width = 2
 
         draw_string2(disp_size, g, fnt, back, place, place_pos, border_color, border_width)
+        g.Dispose()
+        fnt.Dispose()
 
 
     End Sub

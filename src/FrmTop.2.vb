@@ -69,7 +69,8 @@ Partial Public Class FrmTop
 
     ''' <summary>
     ''' Runs once per timer tick. Called with init_flag True, it only resets the static counters and
-    ''' the reference time, and captures nothing. The parameter hides the field of the same name.
+    ''' the reference time, and captures nothing. The parameter hides the field of the same name, so
+    ''' the field, set when interval capture starts, is read as Me.init_flag.
     ''' </summary>
     Private Sub Snap_interval(Optional ByVal init_flag As Boolean = False)
 
@@ -113,9 +114,9 @@ Partial Public Class FrmTop
                 If bmp Is Nothing = False Then
 
                     ' 初期画面として保存
-                    If True = init_flag Then
+                    If True = Me.init_flag Then
                         Me.bmp_start = New Bitmap(bmp)
-                        init_flag = False
+                        Me.init_flag = False
 
                     Else
                     End If
@@ -134,21 +135,19 @@ Partial Public Class FrmTop
                     ' 指定されたパスに出目を入れるか否か
                     Dim path As String = TextBox1.Text
 
-                    ' An empty save path skips saving, and the tick is counted as a drop below.
+                    ' An empty save path skips saving; it and a failed save count as a drop below.
                     If path <> "" Then
                         ' Date folders are made only when the hour or minute box is checked. With
                         ' only the seconds box (CheckBox3) checked, the image goes straight into
                         ' path.
                         If CheckBox1.Checked = True Or CheckBox2.Checked = True Then
                             If create_date_directory(path, day, CheckBox1.Checked, CheckBox2.Checked, CheckBox3.Checked) = True Then
-                                save_image(bmp, path, day, True, fname, extension, quality, CheckBox1.Checked, CheckBox2.Checked, CheckBox3.Checked)
-                                save_flag = True
+                                save_flag = save_image(bmp, path, day, True, fname, extension, quality, CheckBox1.Checked, CheckBox2.Checked, CheckBox3.Checked)
                             Else
                                 ' 3
                             End If
                         Else
-                            save_image(bmp, path, Nothing, False, fname, extension, quality)
-                            save_flag = True
+                            save_flag = save_image(bmp, path, Nothing, False, fname, extension, quality)
                         End If
                     Else
                         ' 2

@@ -254,9 +254,14 @@ Partial Public Class FrmTop
         If IO.File.Exists(vl_pf) = False Then
             Return False
         Else
-            File.Delete(vl_pf)
-            ' File.Delete throws rather than returning when access is denied. Existence is checked
-            ' again so that a file still present gives False.
+            ' File.Delete throws rather than returning when access is denied or the file is in
+            ' use, which gives False. Existence is checked again so that a file still present
+            ' gives False.
+            Try
+                File.Delete(vl_pf)
+            Catch ex As Exception
+                Return False
+            End Try
             If IO.File.Exists(vl_pf) = False Then
                 Return True
             Else
@@ -482,7 +487,7 @@ Partial Public Class FrmTop
 
             Dim skp As Integer = 0
             ' Any failure here, including a bad "#" suffix, is caught, so vl_dev stays Nothing and
-            ' the method returns False without setting mes.
+            ' the method returns False with the reason in mes.
             Try
                 Dim vl_csp As String = check_camera_name(camera_name, skp)
                 vl_dev = DirectShowUtility.AddFilter(vl_graph, DirectShowDefine.GUIDString.FilterCategory.CLSID_VideoInputDeviceCategory, vl_csp, skp, "")
@@ -490,6 +495,7 @@ Partial Public Class FrmTop
                     Throw New Exception("選択したデバイスは使用できません。")
                 End If
             Catch ex As Exception
+                mes = ex.Message
             End Try
 
             If vl_dev Is Nothing = False Then
@@ -497,6 +503,8 @@ Partial Public Class FrmTop
                 vl_pin = DirectShowUtility.FindPin(vl_dev, "キャプチャ")
                 If vl_pin Is Nothing Then
                     mes = "出力ピンが見つかりません"
+                    DirectShowUtility.ReleaseInstance(vl_dev)
+                    DirectShowUtility.ReleaseInstance(vl_graph)
                     Return False
                 End If
 
@@ -530,6 +538,8 @@ Partial Public Class FrmTop
 
                 If vl_sel < 0 Then
                     mes = "フォーマットを取得できませんでした"
+                    DirectShowUtility.ReleaseInstance(vl_dev)
+                    DirectShowUtility.ReleaseInstance(vl_graph)
                     Return False
                 End If
 
@@ -548,14 +558,15 @@ Partial Public Class FrmTop
 
                 vl_ctrl = Nothing
 
-                ' Only a result of 1 counts as started. Any other value releases the graph and
-                ' returns False.
-                If vl_result <> 1 Then
+                ' Run gives S_OK (0) when the graph runs at once and S_FALSE (1) while it is still
+                ' starting; only a failed HRESULT (below 0) releases the graph and returns False.
+                If vl_result < 0 Then
                     MessageBox.Show("カメラのONに失敗しました", ApplicationName)
                     ReleaseGraph()
                     Return False
                 End If
             Else
+                DirectShowUtility.ReleaseInstance(vl_graph)
                 Return False
             End If
         Else

@@ -433,6 +433,7 @@ Partial Public Class FrmTop
         dev.CameraResolution = CameraResolution.Text
         ' On cancel the text boxes are left unchanged and False is returned.
         If Not (dev.ShowDialog = DialogResult.OK) Then
+            dev.Dispose()
             Return False
         End If
         CameraName.Text = dev.CameraName
@@ -530,25 +531,17 @@ Partial Public Class FrmTop
             Dim wh As System.Drawing.Size
             wh = DirectShowUtility.GetVideoSize(mGrp)
             ' The DIB rows come bottom-up, so the FlipY that follows turns the picture upright.
-            ' The buffer's rows are packed 3-byte pixels with no padding, so 640 wide gives 1920
-            ' bytes per row. The picture is copied out of the buffer, which is freed below.
-            result = New Bitmap(wh.Width, wh.Height, Imaging.PixelFormat.Format24bppRgb)
-            Dim bits As Imaging.BitmapData = result.LockBits(New Rectangle(Point.Empty, wh), Imaging.ImageLockMode.WriteOnly, Imaging.PixelFormat.Format24bppRgb)
-            Dim row(wh.Width * 3 - 1) As Byte
-            For y As Integer = 0 To wh.Height - 1
-                Marshal.Copy(IntPtr.Add(buffer, y * row.Length), row, 0, row.Length)
-                Marshal.Copy(row, 0, IntPtr.Add(bits.Scan0, y * bits.Stride), row.Length)
-            Next
-            result.UnlockBits(bits)
+            ' The picture is copied out of the buffer, which is freed below.
+            result = DirectShowUtility.CopyFrame(buffer, wh)
             result.RotateFlip(RotateFlipType.RotateNoneFlipY)
 
             fname = date2fname(d)
             timestamp = date2timestamp(d)
-
-            ' ビットマップをコピーしたら直ちに解放
-            Marshal.FreeHGlobal(buffer)
         Catch ex As Exception
             MsgBox(ex.Message)
+        Finally
+            ' ビットマップをコピーしたら直ちに解放
+            Marshal.FreeHGlobal(buffer)
         End Try
 
         ' Nothing when either interface is missing or any step throws; the error has already been
@@ -600,9 +593,13 @@ Partial Public Class FrmTop
     End Function
 
     Public Function create_path_directory(ByVal path As String) As Boolean
-        If System.IO.Directory.Exists(path) = False Then
-            System.IO.Directory.CreateDirectory(path)
-        End If
+        ' An empty or invalid path makes CreateDirectory throw, which gives False.
+        Try
+            If System.IO.Directory.Exists(path) = False Then
+                System.IO.Directory.CreateDirectory(path)
+            End If
+        Catch ex As Exception
+        End Try
         Return System.IO.Directory.Exists(path)
     End Function
 
@@ -739,7 +736,7 @@ Partial Public Class FrmTop
         Dim br As BorderStruct
         ' The label holds the colour as a signed ARGB integer; opaque black is -16777216.
         Dim int_color As Integer = Color.Black.ToArgb()
-        Integer.TryParse(argb, int_color)
+        If Integer.TryParse(argb, int_color) = False Then int_color = Color.Black.ToArgb()
 
         br.flag = flag
         br.color = Color.FromArgb(int_color)

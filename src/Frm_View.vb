@@ -490,6 +490,7 @@ Public Class Frm_View
         If mSmp Is Nothing Then Return Nothing
 
         Dim bmp As System.Drawing.Bitmap = Nothing
+        Dim buff As System.IntPtr
         Try
             ' The instant is taken once, so the file name and the stamped text describe the same
             ' moment, and the caller gets it back for the dated folders.
@@ -505,7 +506,6 @@ Public Class Frm_View
                 Throw New DirectShowException(hr, "画像サイズが取得できません。" & _
                                               d.ToString)
             End If
-            Dim buff As System.IntPtr
             buff = System.Runtime.InteropServices.Marshal.AllocHGlobal(pSize)
             hr = mSmp.GetCurrentBuffer(pSize, buff)
             If hr <> 0 Then
@@ -518,18 +518,16 @@ Public Class Frm_View
             sz = GetVideoSize(mGrp)
 
             'キャプチャーBuffer(3byte per Pixel)
-            bmp = New System.Drawing.Bitmap(sz.Width, sz.Height, _
-                              sz.Width * 3, _
-                              System.Drawing.Imaging.PixelFormat.Format24bppRgb, _
-                              buff)
+            bmp = CopyFrame(buff, sz)
             ' The RGB24 sample rows arrive bottom-up, so the image is flipped vertically to put
             ' the first row at the top.
             bmp.RotateFlip(System.Drawing.RotateFlipType.RotateNoneFlipY)
             fname = date2fname(d)
             timestamp = date2timestamp(d)
-            System.Runtime.InteropServices.Marshal.FreeHGlobal(buff)
         Catch ex As System.Exception
             MsgBox(ex.Message)
+        Finally
+            System.Runtime.InteropServices.Marshal.FreeHGlobal(buff)
         End Try
         Return bmp
     End Function
@@ -645,11 +643,14 @@ Public Class Frm_View
     ''' <returns>[True]指定したディレクトリが存在する[False]指定したディレクトリが存在しない</returns>
     ''' <remarks></remarks>
     Public Function create_path_directory(ByVal path As String) As Boolean
-        If Not IO.Directory.Exists(path) Then
-            ' CreateDirectory also creates missing parents, and an invalid or inaccessible path
-            ' throws rather than returning False.
-            IO.Directory.CreateDirectory(path)
-        End If
+        Try
+            If Not IO.Directory.Exists(path) Then
+                ' CreateDirectory also creates missing parents; an empty, invalid or inaccessible
+                ' path throws, which gives False.
+                IO.Directory.CreateDirectory(path)
+            End If
+        Catch ex As Exception
+        End Try
         Return IO.Directory.Exists(path)
     End Function
 
@@ -887,9 +888,7 @@ Public Class Frm_View
                         save_image(bmp, path, d, True, fname, img_format, img_quality, CheckBox1.Checked, CheckBox2.Checked, CheckBox3.Checked)
                     End If
                 Else
-                    ' An empty quality makes save_image fall back to DF_JPEG_DEFAULT_QUALITY for
-                    ' JPEG.
-                    save_image(bmp, path, Nothing, False, fname, img_format, "")
+                    save_image(bmp, path, Nothing, False, fname, img_format, img_quality)
                 End If
             End If
 
@@ -1492,7 +1491,7 @@ Public Class Frm_View
         If Not init Is Nothing Then
             '起動直後ならオリジナルの設定の状態を記録する
             init("_init_flag") = True
-            InitValue.Item("ApplicationCurrentProfile") = init
+            InitValue.Item(ApplicationCurrentProfile) = init
         End If
 
         Call enable_save()
@@ -1877,9 +1876,9 @@ Public Class Frm_View
                 load_profile(no)
                 save_profile(no)
             Else
+                MessageBox.Show("指定されたプロファイル(" & no & ")を読み込めなかったのでデフォルトプロファイルを読み込みました", ApplicationName)
                 no = 0
                 load_profile(no)
-                MessageBox.Show("指定されたプロファイル(" & no & ")を読み込めなかったのでデフォルトプロファイルを読み込みました", ApplicationName)
             End If
         End If
 
@@ -2040,15 +2039,18 @@ Public Class Frm_View
         Dim dev As IBaseFilter = Nothing
 
         Try
-            ' Failures while adding the device leave dev as Nothing and end in the check below.
+            ' Failures while adding the device leave dev as Nothing and their reason in mes, and
+            ' end in the check below.
             check_camera_name(camera_name, fpt)
             dev = AddFilter(mgr, GUIDString.FilterCategory.CLSID_VideoInputDeviceCategory, camera_name, fpt, "")
             If dev Is Nothing Then
                 Throw New Exception("選択したデバイスは使用できません。")
             End If
         Catch ex As Exception
+            mes = ex.Message
         End Try
         If mgr Is Nothing OrElse dev Is Nothing Then
+            ReleaseInstance(mgr)
             Exit Function
         End If
 
@@ -2057,6 +2059,7 @@ Public Class Frm_View
         If inp_pin Is Nothing Then
             mes = "出力ピンが見つかりません"
             connected_flag = False
+            ReleaseInstance(mgr)
             Exit Function
         End If
 
@@ -2097,6 +2100,7 @@ Public Class Frm_View
         If interop < 0 Then
             mes = "フォーマットを取得できませんでした"
             connected_flag = False
+            ReleaseInstance(mgr)
             Exit Function
         End If
 
@@ -2110,7 +2114,8 @@ Public Class Frm_View
         Dim hr As Integer
         hr = ctrl.Run
         ctrl = Nothing
-        If hr <> 1 Then
+        ' S_OK (0) and S_FALSE (1, still starting) both mean the graph runs.
+        If hr < 0 Then
             System.Windows.Forms.MessageBox.Show("カメラのONに失敗しました", ApplicationName)
             ReleaseGraph()
             connected_flag = False

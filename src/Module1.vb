@@ -150,10 +150,11 @@ Module Module1
         brs = New SolidBrush(color)
         '文字列の描画
         g.DrawString(mes, fnt, brs, rec_str)
+        brs.Dispose()
     End Sub
     ''' <summary>
     ''' Turns the font size in points into the em size GraphicsPath.AddString expects. Example:
-    ''' 12 pt gives 100*12/72 = 16.67 for Display units, and 16 at DpiX 96 otherwise.
+    ''' 12 pt gives 96*12/72 = 16 for Display units, and 16 at DpiX 96 otherwise.
     ''' </summary>
     Function PointsToPageUnits(ByVal grfx As Graphics, ByVal fnt As Font) As Single
         'unit conversion factor (GDI+ built-in transform):
@@ -163,7 +164,7 @@ Module Module1
         Dim v As Single
         If grfx.PageUnit = GraphicsUnit.Display Then
             ' display units are screen-resolution-dependent (1/96"-pixels), not printer-resolution-dependent (1/72"-pixels)
-            v = 100 * fnt.SizeInPoints / 72
+            v = 96 * fnt.SizeInPoints / 72
         Else
             ' document is using a real-world coordinate system, and we can therefore assume DpiX==DpiY
             v = grfx.DpiX * fnt.SizeInPoints / 72
@@ -192,6 +193,7 @@ Module Module1
         Dim offset_x_total As Single
         Dim offset_y_total As Single
         Dim points As Single
+        Dim str_format As New StringFormat()
 
         b_color = border_info.color
         b_width = border_info.width
@@ -217,7 +219,7 @@ Module Module1
                    fnt.Style, _
                    points, _
                    New PointF(0, 0), _
-                   New StringFormat() _
+                   str_format _
                    )
             gp_rect = path.GetBounds
             mes_size.Width = gp_rect.Width
@@ -263,7 +265,7 @@ Module Module1
                fnt.Style, _
                points, _
                New PointF(offset_x, offset_y), _
-               New StringFormat() _
+               str_format _
                )
         ' The pen is centred on the glyph edge and the fill below covers its inner half, so
         ' only half the width shows outside; filling first would draw the outline over the
@@ -275,6 +277,7 @@ Module Module1
         'リソースを解放する
 
         gp.Dispose()
+        str_format.Dispose()
         brs_border.Dispose()
         brs_font.Dispose()
         pen.Dispose()

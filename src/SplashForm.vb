@@ -40,7 +40,6 @@ Public Class SplashForm
     ''' </summary>
     Private Shared Sub Application_Idle(ByVal sender As Object, ByVal e As EventArgs)
         If Not _form Is Nothing Then
-            MessageBox.Show("called Application idle")
             ' Close the splash form if it is not disposed
             If Not _form.IsDisposed Then
                     _form.Close()

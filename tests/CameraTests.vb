@@ -6,7 +6,10 @@ Public Class CameraTests
         WriteCameraProfile()
         Dim top As FrmTop = StartTop()
         top.Button10.PerformClick()
+        ' The stand-in's graph runs at once, so Run answers S_OK: no error box.
+        Dim seen As Func(Of String) = WhenModalOpens(Answer(DialogResult.OK))
         top.CheckBox10.Checked = True
+        Assert.Null(seen())
         Assert.True(CameraRunning)
         Assert.Equal(Color.LawnGreen, top.Label18.BackColor)
         Assert.True(top.Button12.Enabled)
@@ -94,6 +97,16 @@ Public Class CameraTests
 
         top.TextBox1.Text = ""
         Assert.True(PumpUntil(Function() stat.drop_sum >= 2))
+        Assert.Equal(Color.Red, top.Label19.BackColor)
+
+        ' Without dated folders, a save into a missing folder fails and counts as a drop too.
+        top.CheckBox1.Checked = False
+        top.CheckBox2.Checked = False
+        top.TextBox1.Text = Path.Combine(Folder, "missing")
+        Dim saved As Integer = stat.complete_sum
+        Dim dropped As Integer = stat.drop_sum
+        Assert.True(PumpUntil(Function() stat.drop_sum >= dropped + 2))
+        Assert.Equal(saved, stat.complete_sum)
         Assert.Equal(Color.Red, top.Label19.BackColor)
 
         FrmMonitor.Form.Button2.PerformClick()

@@ -18,6 +18,14 @@ Public Class ProfileTests
         Return StartTop()
     End Function
 
+    ''' <summary>Sets or clears (flag +i or -i) the immutable attribute, which keeps even root from deleting a file.</summary>
+    Private Shared Sub Chattr(ByVal flag As String, ByVal file As String)
+        Using p As Diagnostics.Process = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("chattr", flag & " """ & file & """") With {.UseShellExecute = False})
+            p.WaitForExit()
+            Assert.Equal(0, p.ExitCode)
+        End Using
+    End Sub
+
     ''' <summary>Shows the settings panel and its detailed part (add and delete buttons) on the first tab.</summary>
     Private Shared Sub ShowDetailedSettings(ByVal top As FrmTop)
         top.Button4.PerformClick()
@@ -109,6 +117,23 @@ Public Class ProfileTests
         Dim seen As Func(Of String) = WhenModalOpens(Answer(DialogResult.No))
         top.Button5.PerformClick()
         Assert.Equal(ApplicationName, seen())
+        Assert.True(File.Exists(IniPath(1)))
+        Assert.Equal(2, top.ComboBox2.Items.Count)
+
+        ' A file that can't be deleted keeps its profile, and the user is told.
+        Dim refusal As Func(Of String) = Nothing
+        Chattr("+i", IniPath(1))
+        Try
+            seen = WhenModalOpens(Sub(f)
+                                      refusal = WhenModalOpens(Answer(DialogResult.OK))
+                                      f.DialogResult = DialogResult.Yes
+                                  End Sub)
+            top.Button5.PerformClick()
+            Assert.Equal(ApplicationName, seen())
+            Assert.Equal(ApplicationName, refusal())
+        Finally
+            Chattr("-i", IniPath(1))
+        End Try
         Assert.True(File.Exists(IniPath(1)))
         Assert.Equal(2, top.ComboBox2.Items.Count)
 

@@ -79,7 +79,7 @@ Public MustInherit Class ProgramTest
 
     ''' <summary>
     ''' Runs answer on the next modal window that opens (a MessageBox or a dialog) while the caller
-    ''' is blocked in it, and returns what was seen: the window's title.
+    ''' is blocked in it, and returns what was seen: the window's title. Asking for it ends the watch.
     ''' </summary>
     Protected Shared Function WhenModalOpens(ByVal answer As Action(Of Form)) As Func(Of String)
         Dim before As New List(Of Form)
@@ -99,7 +99,10 @@ Public MustInherit Class ProgramTest
                                    Next
                                End Sub
         timer.Start()
-        Return Function() seen
+        Return Function()
+                   timer.Stop()
+                   Return seen
+               End Function
     End Function
 
     ''' <summary>Clicks a control that has no PerformClick, such as a Label.</summary>

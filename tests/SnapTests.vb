@@ -39,6 +39,17 @@ Public Class SnapTests
         Assert.Equal(Path.GetFileNameWithoutExtension(files(0)), preview.Text)
         Assert.Equal(New Size(480, 640), preview.PictureBox1.Image.Size)
         Assert.True(PumpUntil(Function() OpenForm(Of Frm_Image)() Is Nothing, 3000))
+
+        ' With the save folder left empty the snap still takes its picture and shows it.
+        Dim workingFolder As String = Directory.GetCurrentDirectory()
+        Directory.SetCurrentDirectory(Folder)
+        Try
+            top.TextBox1.Text = ""
+            top.Button12.PerformClick()
+            Assert.NotNull(OpenForm(Of Frm_Image)())
+        Finally
+            Directory.SetCurrentDirectory(workingFolder)
+        End Try
     End Sub
 
     <Fact()>

@@ -34,7 +34,7 @@ Public Class FilterGraph
         Return StandIn.S_OK
     End Function
 
-    ''' <summary>Answers S_FALSE, as a live graph does while it is still starting.</summary>
+    ''' <summary>Answers S_OK: the painting timer runs at once, so the graph has started.</summary>
     Public Function Run() As Integer Implements IMediaControl.Run
         If source Is Nothing Then Return StandIn.VFW_E_NOT_CONNECTED
         If painter Is Nothing Then
@@ -42,7 +42,7 @@ Public Class FilterGraph
             painter.Interval = 100
         End If
         painter.Start()
-        Return StandIn.S_FALSE
+        Return StandIn.S_OK
     End Function
 
     Public Function [Stop]() As Integer Implements IMediaControl.Stop
