@@ -149,10 +149,10 @@ Public Class FormBorderTest
         ' Drawing goes to a Graphics from CreateGraphics, so the five captions stay only until the
         ' picture box is next repainted.
         For pos = 1 To 5
-            disp_conpose_font("これは場所を表す文字列です", pos)
+            disp_compose_font("これは場所を表す文字列です", pos)
         Next
     End Sub
-    Public Sub disp_conpose_font(ByVal place As String, ByVal place_pos As Integer)
+    Public Sub disp_compose_font(ByVal place As String, ByVal place_pos As Integer)
         Dim back As Color = Color.White
         Dim disp_size As Size
         Dim fnt As Font = New Font("MS UI Gothic", 18.0, FontStyle.Regular, GraphicsUnit.Point)
@@ -189,7 +189,7 @@ Public Class FormBorderTest
 
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FormBorderTest_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
     End Sub
 End Class

@@ -21,7 +21,7 @@ Public Class FrmMonitor
 
     Private monitor_ratio As Single = 100
 
-    Private Sub FrmPic_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+    Private Sub FrmMonitor_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
         Dim hr As Int32
         Dim vstate As Int32
         Dim iv As DirectShowDefine.IVideoWindow
@@ -68,7 +68,7 @@ Public Class FrmMonitor
 
     End Sub
 
-    Private Sub FrmPic_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub FrmMonitor_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
         'フォームを非表示にする。
         e.Cancel = True
@@ -158,7 +158,7 @@ Public Class FrmMonitor
         _p_form.frmStat.show_change(_form.Button2)
     End Sub
 
-    Private Sub FrmPic_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub FrmMonitor_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         ' Form returns Nothing until this form has been loaded.
         _form = Me
 

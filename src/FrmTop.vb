@@ -16,7 +16,7 @@ Partial Public Class FrmTop
     Friend WithEvents Label28 As System.Windows.Forms.Label
 
 
-    Private Sub Frm_View_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub FrmTop_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' CheckBox12 means interval capture is running; closing then needs confirmation, and
         ' answering No cancels the close before anything is disposed.
         If Me.CheckBox12.Checked Then
@@ -41,7 +41,7 @@ Partial Public Class FrmTop
         End If
     End Sub
 
-    Private Sub Frm_View_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub FrmTop_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         ReleaseGraph()
     End Sub
 
@@ -99,7 +99,7 @@ Partial Public Class FrmTop
     End Sub
     ' End Sub
 
-    Private Sub Frm_Main_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FrmTop_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         frmMon = New FrmMonitor
         FrmMonitor.p_form = Me

@@ -129,7 +129,7 @@ Public Class Frm_View
         End If
 
     End Sub
-    Private Sub Frm_Main_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) _
+    Private Sub Frm_View_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) _
                                  Handles MyBase.Load
         '▼▼▼ mod from here ▼▼▼ render window
         frm_pic = New FrmPic
@@ -2006,7 +2006,7 @@ Public Class Frm_View
 
     End Sub
 
-    Private Sub Button14_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label20.Click
+    Private Sub Label20_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label20.Click
         '▼▼▼ mod from here ▼▼▼ logo Click
         Dim mes As String = ""
         mes = ApplicationName & " Version" & ApplicationVersion
