@@ -97,7 +97,6 @@ Partial Public Class FrmTop
             Me.CheckBox13.Checked = Not Me.CheckBox13.Checked
         End If
     End Sub
-    ' End Sub
 
     Private Sub FrmTop_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
@@ -157,7 +156,6 @@ Partial Public Class FrmTop
 
         System.Diagnostics.Trace.Listeners.Add(New System.Diagnostics.TextWriterTraceListener(Console.Out))
     End Sub
-    ' End Sub
 
 
     ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
@@ -274,7 +272,6 @@ Partial Public Class FrmTop
                 "capture.dirsec.bool"}
         Return conf
     End Function
-    ' End Function
 
     Public Sub read_all_profile(ByRef ht As Hashtable)
         Dim fn As String() = System.IO.Directory.GetFiles(ApplicationPath, ApplicationName & "_*.ini")
@@ -443,7 +440,6 @@ Partial Public Class FrmTop
 
         Return True
     End Function
-    ' End Function
 #End Region
 
     ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
@@ -457,7 +453,6 @@ Partial Public Class FrmTop
         End With
         DirectShowUtility.ReleaseInstance(Of DirectShowDefine.IGraphBuilder)(mGrp)
     End Sub
-    ' End Sub
 
     ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
     '   キャプチャグラフを作成する（失敗したときは graph を Nothing にする）
@@ -548,7 +543,6 @@ Partial Public Class FrmTop
         ' shown to the user. d is set even on failure.
         Return result
     End Function
-    ' End Function
 
     Public Function date2fname(ByVal d As Date) As String
         Dim ret As String = ""
@@ -664,7 +658,6 @@ Partial Public Class FrmTop
         ' True only when the final folder exists after the attempt.
         Return System.IO.Directory.Exists(tmp_child)
     End Function
-    ' End Function
 
     ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
     '   文字列の位置を取得する

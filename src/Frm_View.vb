@@ -131,10 +131,8 @@ Public Class Frm_View
     End Sub
     Private Sub Frm_View_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) _
                                  Handles MyBase.Load
-        '▼▼▼ mod from here ▼▼▼ render window
         frm_pic = New FrmPic
         frm_pic.p_frm = Me
-        '▲▲▲ mod to here ▲▲▲ render window
 
         Panel_config.Visible = False
         Panel_config.Enabled = False
@@ -411,7 +409,6 @@ Public Class Frm_View
     ''' DirectShowのキャプチャデバイス選択画面生成
     ''' </summary>
     Private Sub SelectDevice()
-        '▼▼▼ mod from here ▼▼▼ Redesign the CaptureDevice
         Dim dlg As Dlg_CaptureDevice
         dlg = New Dlg_CaptureDevice
 
@@ -421,11 +418,10 @@ Public Class Frm_View
 
         Me.TextBox5.Text = dlg.CameraName
         Me.TextBox7.Text = dlg.CameraResolution
-        '▲▲▲ mod to here ▲▲▲ Redesign the CaptureDevice
 
     End Sub
     ''' <summary>
-    ''' 画面制御モジュールに移動
+    ''' カメラのデバイスを廃棄する
     ''' </summary>
     ''' <remarks></remarks>
     Private Sub ReleaseGraph()
@@ -450,7 +446,7 @@ Public Class Frm_View
     End Sub
 
     ''' <summary>
-    ''' 画面制御モジュールに移動:すべてのパラメータ変更
+    ''' モニタ画面の大きさに合わせて映像の表示を変更する
     ''' </summary>
     ''' <remarks></remarks>
     Public Sub ViewSizeChange()
@@ -470,10 +466,8 @@ Public Class Frm_View
             sz_h = 1
         End If
 
-        '▼▼▼ mod from here ▼▼▼ add code
         frm_pic.Pic_View.Size = New Size(sz_w, sz_h)
         SetVideoRenderer(mGrp, frm_pic.Pic_View, RendererScale.KeepAspect)
-        '▲▲▲ mod to here ▲▲▲ add code
 
 
     End Sub
@@ -1292,10 +1286,8 @@ Public Class Frm_View
         CheckBox11.Text = txt
         Button10.Text = txt
 
-        '▼▼▼ mod from here ▼▼▼ render window
         frm_pic.Visible = CheckBox11.Checked
         frm_pic.Text = get_camera_text()
-        '▲▲▲ mod to here ▲▲▲ render window
 
     End Sub
 
@@ -1359,7 +1351,6 @@ Public Class Frm_View
 
     Private Sub CheckBox10_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox10.CheckedChanged
 
-        '▼▼▼ mod from here ▼▼▼ render window
         frm_pic.mGrp = Me.mGrp
 
         Dim flag As Boolean = False
@@ -1419,13 +1410,10 @@ Public Class Frm_View
             'よって少し待ちを入れてみる
             System.Threading.Thread.Sleep(3000)
         End If
-        '▲▲▲ mod to here ▲▲▲ render window
 
         CameraRunning = flag
 
-        '▼▼▼ mod from here ▼▼▼ render window
         Me.frm_pic.mGrp = Me.mGrp
-        '▲▲▲ mod to here ▲▲▲ render window
     End Sub
 
     ''' <summary>
@@ -2007,14 +1995,12 @@ Public Class Frm_View
     End Sub
 
     Private Sub Label20_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label20.Click
-        '▼▼▼ mod from here ▼▼▼ logo Click
         Dim mes As String = ""
         mes = ApplicationName & " Version" & ApplicationVersion
         mes = mes & vbCrLf
         mes = mes & vbCrLf & "Copyright(C)2008 SAMPLE WORKS,INC"
 
         System.Windows.Forms.MessageBox.Show(mes, ApplicationName)
-        '▲▲▲ mod to here ▲▲▲ logo Click
 
     End Sub
 
