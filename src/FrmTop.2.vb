@@ -74,7 +74,7 @@ Partial Public Class FrmTop
     ''' </summary>
     Private Sub Snap_interval(Optional ByVal init_flag As Boolean = False)
 
-        Dim caption As String = ""
+        Dim timestamp As String = ""
         Dim fname As String = ""
         Dim day As Date = Nothing
         Dim n As Date = System.DateTime.Now
@@ -107,7 +107,7 @@ Partial Public Class FrmTop
             Else
                 pause_flag = True
 
-                Dim bmp As Bitmap = snap_image(caption, fname, day)
+                Dim bmp As Bitmap = snap_image(timestamp, fname, day)
 
                 fname = CStr(TextBox4.Text & fname)
                 Dim save_flag As Boolean = False
@@ -125,7 +125,7 @@ Partial Public Class FrmTop
                     trans_image(bmp)
 
                     ' 文字列を合成
-                    compose_image(bmp, caption)
+                    compose_image(bmp, timestamp)
 
                     ' 拡張子と圧縮率指定を取得する
                     Dim extension As String = ""
@@ -393,28 +393,28 @@ Partial Public Class FrmTop
     ''' matched without regard to case.
     ''' </summary>
     Function get_interval_color(ByVal condition As String, Optional ByVal flag As Boolean = True) As Color
-        Dim fore_color As Color = Color.LightGray
+        Dim back_color As Color = Color.LightGray
         Select Case condition.ToUpper()
 
             Case "ON"
-                fore_color = Color.LightYellow
+                back_color = Color.LightYellow
 
                 If flag = True Then
-                    fore_color = Color.LightGreen
+                    back_color = Color.LightGreen
                 End If
 
             Case "OFF"
-                fore_color = Color.LightGray
+                back_color = Color.LightGray
             Case "ERROR"
-                fore_color = Color.LightGray
+                back_color = Color.LightGray
                 If flag = True Then
-                    fore_color = Color.Red
+                    back_color = Color.Red
                 End If
 
             Case Else
         End Select
 
-        Return fore_color
+        Return back_color
     End Function
 
     Private Sub IntervalSnap(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox12.CheckedChanged
@@ -427,21 +427,21 @@ Partial Public Class FrmTop
         Else
         End If
 
-        Dim fore_color As Color = get_interval_color("off")
+        Dim back_color As Color = get_interval_color("off")
 
-        Me.Label19.BackColor = fore_color
+        Me.Label19.BackColor = back_color
 
-        Dim file_name As String = ""
+        Dim image_path As String = ""
 
         Dim idx As Integer = CInt(Me.ComboBox2.SelectedItem)
 
         Dim ht As Hashtable = CType(InitValue(idx), Hashtable)
 
-        file_name = CStr(ht.Item("image.path.str"))
+        image_path = CStr(ht.Item("image.path.str"))
 
         ' Takes the first character of the stored image path, so that path must not be empty or
         ' Substring throws.
-        frmStat.drive_name = file_name.Substring(0, 1)
+        frmStat.drive_name = image_path.Substring(0, 1)
 
         Me.Timer1.Enabled = Me.CheckBox12.Checked
         If Me.Timer1.Enabled = True Then
@@ -740,13 +740,13 @@ Partial Public Class FrmTop
 
         Dim flag_interval As Boolean = False
 
-        Dim fore_color As Color = Color.LightGray
+        Dim back_color As Color = Color.LightGray
 
         If Me.CheckBox10.Checked Then
-            fore_color = Color.LawnGreen
+            back_color = Color.LawnGreen
         End If
 
-        Me.Label18.BackColor = fore_color
+        Me.Label18.BackColor = back_color
 
         If Me.CheckBox10.Checked = True Then
             flag_interval = True
@@ -905,22 +905,22 @@ Partial Public Class FrmTop
     Public Sub str2font(ByVal str As String, ByRef font As Font, ByRef color As Color)
 
         Dim ht As New Hashtable
-        Dim tstr(), hoge() As String
+        Dim pairs(), pair() As String
 
-        tstr = Split(str, ",")
+        pairs = Split(str, ",")
 
-        If tstr Is Nothing = True Then
+        If pairs Is Nothing = True Then
             Exit Sub
         Else
         End If
 
-        For cnt As Integer = 0 To tstr.GetUpperBound(0)
+        For cnt As Integer = 0 To pairs.GetUpperBound(0)
 
-            hoge = Split(tstr(cnt), ":")
+            pair = Split(pairs(cnt), ":")
 
             ' Pieces that do not split into exactly one name and one value are skipped.
-            If hoge.Length = 2 Then
-                ht.Item(hoge(0)) = hoge(1)
+            If pair.Length = 2 Then
+                ht.Item(pair(0)) = pair(1)
             End If
 
         Next

@@ -405,12 +405,12 @@ Partial Public Class FrmTop
             End If
         End If
         InitValue.Remove(ApplicationCurrentProfile)
-        Dim vl_tmp As Integer = ComboBox2.SelectedIndex
+        Dim vl_removed_index As Integer = ComboBox2.SelectedIndex
         ' The next profile up in the list is selected. Removing the first item leaves the
         ' selection to the ComboBox.
-        ComboBox2.Items.RemoveAt(vl_tmp)
-        If vl_tmp > 0 Then
-            ComboBox2.SelectedIndex = vl_tmp - 1
+        ComboBox2.Items.RemoveAt(vl_removed_index)
+        If vl_removed_index > 0 Then
+            ComboBox2.SelectedIndex = vl_removed_index - 1
         End If
     End Sub
 
@@ -418,28 +418,28 @@ Partial Public Class FrmTop
                               ByVal e As System.EventArgs) Handles Button1.Click
 
         Dim vl_i As Integer
-        Dim vl_mi As Integer = -1
+        Dim vl_max_no As Integer = -1
         ' The new number is one more than the highest in the list, e.g. items 0, 2 and 5 give 6.
         ' Gaps are not reused, and an empty list adds nothing.
         For vl_i = 0 To ComboBox2.Items.Count - 1
-            Dim vl_i2 As Integer = CInt(ComboBox2.Items.Item(vl_i))
-            If vl_i2 > vl_mi Then
-                vl_mi = vl_i2
+            Dim vl_item_no As Integer = CInt(ComboBox2.Items.Item(vl_i))
+            If vl_item_no > vl_max_no Then
+                vl_max_no = vl_item_no
             End If
         Next
 
-        If vl_mi < 0 Then
+        If vl_max_no < 0 Then
             Exit Sub
         End If
 
-        Dim vl_j As Integer = vl_mi + 1
-        Dim vl_k As Hashtable = init_profile()
-        InitValue.Item(vl_j) = vl_k
-        Dim vl_idx As Integer = ComboBox2.Items.Add(vl_j)
-        If vl_idx >= 0 Then
+        Dim vl_new_no As Integer = vl_max_no + 1
+        Dim vl_new_profile As Hashtable = init_profile()
+        InitValue.Item(vl_new_no) = vl_new_profile
+        Dim vl_new_index As Integer = ComboBox2.Items.Add(vl_new_no)
+        If vl_new_index >= 0 Then
             ' Selecting the new item raises SelectedIndexChanged, which loads the new profile into
             ' the controls.
-            ComboBox2.SelectedIndex = vl_idx
+            ComboBox2.SelectedIndex = vl_new_index
         End If
     End Sub
 #End Region
@@ -453,22 +453,22 @@ Partial Public Class FrmTop
         MessageBox.Show(vl_mes, ApplicationName)
     End Sub
 
-    Public Function check_camera_name(ByVal camera_name As String, ByRef skp As Integer) As String
-        Dim vl_csp As String = camera_name
-        skp = 0
-        Dim vl_ss() As String
-        vl_ss = Split(camera_name, "#")
-        If vl_ss.Length = 2 Then
-            vl_csp = vl_ss(0)
-            ' CInt throws on a suffix that is not a number. "Cam#3" gives "Cam" with skp 2, and
+    Public Function check_camera_name(ByVal camera_name As String, ByRef skip As Integer) As String
+        Dim vl_base_name As String = camera_name
+        skip = 0
+        Dim vl_parts() As String
+        vl_parts = Split(camera_name, "#")
+        If vl_parts.Length = 2 Then
+            vl_base_name = vl_parts(0)
+            ' CInt throws on a suffix that is not a number. "Cam#3" gives "Cam" with skip 2, and
             ' both "#1" and "#2" give 1. A name with no '#' or with two or more '#' is returned
-            ' whole with skp 0.
-            skp = CInt(vl_ss(1))
-            If skp >= 2 Then
-                skp = skp - 1
+            ' whole with skip 0.
+            skip = CInt(vl_parts(1))
+            If skip >= 2 Then
+                skip = skip - 1
             End If
         End If
-        Return vl_csp
+        Return vl_base_name
     End Function
 
     Public Function connect_device(ByVal camera_name As String, _
@@ -485,12 +485,12 @@ Partial Public Class FrmTop
         'ここでパース
         If vl_graph Is Nothing = False Then
 
-            Dim skp As Integer = 0
+            Dim skip As Integer = 0
             ' Any failure here, including a bad "#" suffix, is caught, so vl_dev stays Nothing and
             ' the method returns False with the reason in mes.
             Try
-                Dim vl_csp As String = check_camera_name(camera_name, skp)
-                vl_dev = DirectShowUtility.AddFilter(vl_graph, DirectShowDefine.GUIDString.FilterCategory.CLSID_VideoInputDeviceCategory, vl_csp, skp, "")
+                Dim vl_base_name As String = check_camera_name(camera_name, skip)
+                vl_dev = DirectShowUtility.AddFilter(vl_graph, DirectShowDefine.GUIDString.FilterCategory.CLSID_VideoInputDeviceCategory, vl_base_name, skip, "")
                 If vl_dev Is Nothing Then
                     Throw New Exception("選択したデバイスは使用できません。")
                 End If
@@ -509,22 +509,22 @@ Partial Public Class FrmTop
                 End If
 
                 Dim vl_mt As DirectShowDefine.AMMediaType = Nothing
-                Dim vl_sel As Integer = -1
-                Dim vl_cou As Integer = 0
+                Dim vl_format_index As Integer = -1
+                Dim vl_position As Integer = 0
 
                 Try
-                    ' vl_sel is the position of the first format whose "WxH" text equals
+                    ' vl_format_index is the position of the first format whose "WxH" text equals
                     ' resolution exactly, e.g. "640x480". If none matches, it stays -1 and the
                     ' check after the Try returns False.
-                    For Each vl_y As DirectShowUtility.FORMATINFORMATION In DirectShowUtility.EnumFormat(vl_pin)
-                        Dim vl_s As String = String.Format("{0}x{1}", vl_y.Size.Width, vl_y.Size.Height)
-                        If vl_s = resolution Then
-                            vl_sel = vl_cou
+                    For Each vl_format As DirectShowUtility.FORMATINFORMATION In DirectShowUtility.EnumFormat(vl_pin)
+                        Dim vl_size_text As String = String.Format("{0}x{1}", vl_format.Size.Width, vl_format.Size.Height)
+                        If vl_size_text = resolution Then
+                            vl_format_index = vl_position
                             Exit For
                         End If
-                        vl_cou = vl_cou + 1
+                        vl_position = vl_position + 1
                     Next
-                    vl_mt = DirectShowUtility.GetFormat(vl_pin, vl_sel)
+                    vl_mt = DirectShowUtility.GetFormat(vl_pin, vl_format_index)
                     DirectShowUtility.SetFormat(vl_pin, vl_mt)
                 Catch ex As Exception
                     MsgBox("フォーマットの列挙中に問題が発生しました。" & vbCrLf & "理由：" & ex.Message)
@@ -536,7 +536,7 @@ Partial Public Class FrmTop
                     End If
                 End Try
 
-                If vl_sel < 0 Then
+                If vl_format_index < 0 Then
                     mes = "フォーマットを取得できませんでした"
                     DirectShowUtility.ReleaseInstance(vl_dev)
                     DirectShowUtility.ReleaseInstance(vl_graph)
@@ -587,35 +587,35 @@ exit_ng:
     End Sub
 
     Private Sub Button14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button14.Click, Button15.Click, Button16.Click
-        Dim vl_b As Button = CType(sender, Button)
-        Dim vl_c As Color = System.Drawing.Color.Black
-        Dim vl_l As Label = Nothing
+        Dim vl_button As Button = CType(sender, Button)
+        Dim vl_color As Color = System.Drawing.Color.Black
+        Dim vl_label As Label = Nothing
 
         ' One handler serves three buttons. Each button name maps to the label that holds its
         ' border color.
-        Select Case vl_b.Name
+        Select Case vl_button.Name
             Case "Button14"
-                vl_l = Label22
+                vl_label = Label22
             Case "Button15"
-                vl_l = Label23
+                vl_label = Label23
             Case "Button16"
-                vl_l = Label24
+                vl_label = Label24
         End Select
 
-        If vl_l Is Nothing = False Then
-            Dim vl_col As Integer
+        If vl_label Is Nothing = False Then
+            Dim vl_argb As Integer
             ' The label holds Color.ToArgb as a decimal string, e.g. opaque red is -65536. Text
             ' that cannot be parsed starts the dialog at black.
-            If Integer.TryParse(vl_l.Text, vl_col) = True Then
-                vl_c = System.Drawing.Color.FromArgb(vl_col)
+            If Integer.TryParse(vl_label.Text, vl_argb) = True Then
+                vl_color = System.Drawing.Color.FromArgb(vl_argb)
             End If
         End If
-        ColorDialog1.Color = vl_c
+        ColorDialog1.Color = vl_color
         If ColorDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
-            vl_c = ColorDialog1.Color
+            vl_color = ColorDialog1.Color
             ' The picked color is stored back in the same ARGB format and marks the profile as
             ' changed.
-            vl_l.Text = CStr(vl_c.ToArgb())
+            vl_label.Text = CStr(vl_color.ToArgb())
             enable_save()
         End If
     End Sub

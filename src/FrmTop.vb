@@ -296,8 +296,8 @@ Partial Public Class FrmTop
             Dim name As String = fname.Substring(0, fname.IndexOf("."))
             name = name.Substring(name.IndexOf("_") + 1)
 
-            Dim [ctype] As Integer
-            If Integer.TryParse(name, [ctype]) Then
+            Dim profile_no As Integer
+            If Integer.TryParse(name, profile_no) Then
                 Dim no_ht As Hashtable = New Hashtable
                 Dim key As String() = Me.get_config_keys()
 
@@ -309,7 +309,7 @@ Partial Public Class FrmTop
                     End If
                     ' Keys are Integers. Names such as "_03" and "_3" map to the same key, and the
                     ' file later in sorted order wins.
-                    ht.Item([ctype]) = no_ht
+                    ht.Item(profile_no) = no_ht
                 End If
             End If
         Next

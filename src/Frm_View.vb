@@ -33,7 +33,7 @@ Public Class Frm_View
     ''' <remarks></remarks>
     Private Sub Frm_View_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Dim mes As String
-        Dim secure As Boolean
+        Dim cancel_close As Boolean
 
         ' The question is asked only while interval capture is on, and answering No cancels the
         ' close.
@@ -41,10 +41,10 @@ Public Class Frm_View
             mes = ""
             mes = "インターバルキャプチャ中ですが、終了してもよろしいですか？"
 
-            secure = System.Windows.Forms.MessageBox.Show(mes, ApplicationName, MessageBoxButtons.YesNo) _
+            cancel_close = System.Windows.Forms.MessageBox.Show(mes, ApplicationName, MessageBoxButtons.YesNo) _
                      = DialogResult.No
 
-            If secure Then
+            If cancel_close Then
                 '途中で中止した場合は処理取り消し(キャンセル)
                 e.Cancel = True
                 Exit Sub
@@ -196,17 +196,17 @@ Public Class Frm_View
             ' when the form closes.
             CheckBox15.Checked = True
         Else
-            Dim fname As String = "profile.no.int"
+            Dim key As String = "profile.no.int"
             Dim filepath As String = IO.Path.Combine(ApplicationPath, ApplicationName & ".ini")
 
             ' On the first run the file is created holding profile 0.
             If IO.File.Exists(filepath) Then
-                arg_no = read_ini_int(filepath, fname)
+                arg_no = read_ini_int(filepath, key)
             Else
                 Dim ht As New Hashtable
 
                 arg_no = 0
-                ht(fname) = arg_no
+                ht(key) = arg_no
 
                 write_ini_file(filepath, ht)
             End If
@@ -1964,28 +1964,28 @@ Public Class Frm_View
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        Dim value As Integer = -1
-        Dim new_value As Integer
+        Dim max_no As Integer = -1
+        Dim new_no As Integer
         Dim init As Hashtable
 
         Dim items As Integer = ComboBox2.Items.Count
         For i As Integer = 0 To ComboBox2.Items.Count - 1
-            Dim tmp As Integer = ComboBox2.Items(i)
-            If tmp > value Then
-                value = tmp
+            Dim item_no As Integer = ComboBox2.Items(i)
+            If item_no > max_no Then
+                max_no = item_no
             End If
         Next
-        If value < 0 Then
+        If max_no < 0 Then
             Exit Sub
         End If
         ' The new number is one above the highest listed, e.g. 0, 2 and 5 give 6, so appending
         ' keeps the list ascending.
-        new_value = value + 1
+        new_no = max_no + 1
 
         init = init_profile()
-        InitValue(new_value) = init
+        InitValue(new_no) = init
         Dim idx As Integer
-        idx = ComboBox2.Items.Add(new_value)
+        idx = ComboBox2.Items.Add(new_no)
         If idx >= 0 Then
             ' Selecting it runs ComboBox2_SelectedIndexChanged, which may ask to save the current
             ' profile and then loads the new default one.
@@ -2004,14 +2004,14 @@ Public Class Frm_View
 
     End Sub
 
-    Public Sub check_camera_name(ByRef camera_name As String, ByRef skp As Integer)
+    Public Sub check_camera_name(ByRef camera_name As String, ByRef skip As Integer)
         Dim params() As String
         ' "name#n" is split into the device name and n, e.g. "Cam#1" gives "Cam" and 1. Any other
         ' count of "#" leaves both unchanged, and a non-numeric n throws.
         params = Split(camera_name, "#")
         If params.Length = 2 Then
             camera_name = params(0)
-            skp = params(1)
+            skip = params(1)
         End If
     End Sub
     Public Function connect_device(ByVal camera_name As String, ByVal resolution As String, ByRef mes As String) As Boolean
@@ -2021,14 +2021,14 @@ Public Class Frm_View
         Dim ctrl As DirectShowDefine.IMediaControl
         Dim inp_pin As DirectShowDefine.IPin
         Dim mt As AMMediaType
-        Dim fpt As Integer
+        Dim skip As Integer
         Dim dev As IBaseFilter = Nothing
 
         Try
             ' Failures while adding the device leave dev as Nothing and their reason in mes, and
             ' end in the check below.
-            check_camera_name(camera_name, fpt)
-            dev = AddFilter(mgr, GUIDString.FilterCategory.CLSID_VideoInputDeviceCategory, camera_name, fpt, "")
+            check_camera_name(camera_name, skip)
+            dev = AddFilter(mgr, GUIDString.FilterCategory.CLSID_VideoInputDeviceCategory, camera_name, skip, "")
             If dev Is Nothing Then
                 Throw New Exception("選択したデバイスは使用できません。")
             End If
@@ -2051,7 +2051,7 @@ Public Class Frm_View
 
         'フォーマット設定
         mt = Nothing
-        Dim interop As Integer = -1
+        Dim format_index As Integer = -1
         Dim index As Integer = 0
         Try
             Dim finfo As Collection
@@ -2063,16 +2063,16 @@ Public Class Frm_View
                                    item.Size.Width, _
                                    item.Size.Height)
 
-                ' The resolution must match "WxH" exactly, e.g. "640x480"; interop keeps -1 when
-                ' no format matches.
+                ' The resolution must match "WxH" exactly, e.g. "640x480"; format_index keeps -1
+                ' when no format matches.
                 If sz = resolution Then
-                    interop = index
+                    format_index = index
                     Exit For
                 End If
                 index += 1
             Next
 
-            mt = GetFormat(inp_pin, interop)
+            mt = GetFormat(inp_pin, format_index)
             SetFormat(inp_pin, mt)
         Catch ex As Exception
             MsgBox("フォーマットの列挙中に問題が発生しました。" & vbCrLf & _
@@ -2083,7 +2083,7 @@ Public Class Frm_View
                 DeleteMediaType(mt)
             End If
         End Try
-        If interop < 0 Then
+        If format_index < 0 Then
             mes = "フォーマットを取得できませんでした"
             connected_flag = False
             ReleaseInstance(mgr)
