@@ -109,7 +109,7 @@ Partial Public Class FrmTop
 
                 Dim bmp As Bitmap = snap_image(timestamp, fname, day)
 
-                fname = CStr(TextBox4.Text & fname)
+                fname = TextBox4.Text & fname
                 Dim save_flag As Boolean = False
                 If bmp Is Nothing = False Then
 
@@ -595,15 +595,15 @@ Partial Public Class FrmTop
         Dim text As String = ""
 
         If TextBox5.Text <> "" Then
-            text = CStr(text & Me.TextBox5.Text)
+            text = text & Me.TextBox5.Text
         Else
-            text = CStr(text & "カメラ名なし")
+            text = text & "カメラ名なし"
         End If
 
         If Me.TextBox7.Text <> "" Then
-            text = CStr(text & "(" & Me.TextBox7.Text & ")")
+            text = text & "(" & Me.TextBox7.Text & ")"
         Else
-            text = CStr(text & "(未指定)")
+            text = text & "(未指定)"
         End If
 
         Return text
@@ -707,11 +707,8 @@ Partial Public Class FrmTop
 
         If Me.CheckBox10.Checked = True Then
 
-            Dim device_name As String = ""
-            Dim device_size As String = "320x240"
-
-            device_name = Me.TextBox5.Text
-            device_size = Me.TextBox7.Text
+            Dim device_name As String = Me.TextBox5.Text
+            Dim device_size As String = Me.TextBox7.Text
 
             ' If the device name or the size text is empty, the box is unchecked and no connection
             ' is tried.

@@ -123,8 +123,8 @@ Partial Public Class FrmTop
         CheckBox8.Checked = CBool(vl_p.Item("start.capture.bool"))
         CheckBox14.Checked = CBool(vl_p.Item("start.interval.bool"))
 
-        NumericUpDown2.Value = CDec(CInt(vl_p.Item("capture.close.int")))
-        NumericUpDown1.Value = CDec(CInt(vl_p.Item("capture.interval.int")))
+        NumericUpDown2.Value = CInt(vl_p.Item("capture.close.int"))
+        NumericUpDown1.Value = CInt(vl_p.Item("capture.interval.int"))
 
         CheckBox1.Checked = CBool(vl_p.Item("capture.dirhour.bool"))
         CheckBox2.Checked = CBool(vl_p.Item("capture.dirmin.bool"))

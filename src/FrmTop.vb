@@ -21,7 +21,6 @@ Partial Public Class FrmTop
         ' answering No cancels the close before anything is disposed.
         If Me.CheckBox12.Checked Then
             Dim s As String
-            s = ""
             s = "インターバルキャプチャ中ですが、終了してもよろしいですか？"
             If System.Windows.Forms.MessageBox.Show(s, ApplicationName, Windows.Forms.MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.No Then
                 e.Cancel = True
@@ -174,10 +173,8 @@ Partial Public Class FrmTop
         Dim args() As String
         args = System.Environment.GetCommandLineArgs()
         Dim val As Integer
-        Dim f As Boolean
 
         val = 0
-        f = False
 
         If args.Length > 1 Then
             ' args(0) is the program path, so args(1) is the profile number. Text that does not

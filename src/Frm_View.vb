@@ -38,7 +38,6 @@ Public Class Frm_View
         ' The question is asked only while interval capture is on, and answering No cancels the
         ' close.
         If CheckBox12.Checked Then
-            mes = ""
             mes = "インターバルキャプチャ中ですが、終了してもよろしいですか？"
 
             cancel_close = System.Windows.Forms.MessageBox.Show(mes, ApplicationName, MessageBoxButtons.YesNo) _
@@ -185,7 +184,6 @@ Public Class Frm_View
     Public Sub set_exec_parameter(ByRef no As Integer, ByRef flag As Boolean)
         Dim args() As String
         Dim arg_no As Integer = 0
-        Dim ini_file_flag As Boolean = False
 
         ' args(0) is the program path, args(1) the profile number and args(2) the start-event
         ' switch. A non-numeric args(1) parses as 0.
@@ -1358,7 +1356,6 @@ Public Class Frm_View
             'キャプチャ開始のチェック在り
             Dim cam_name As String
             Dim cam_sz As String
-            cam_sz = "320x240"
             cam_name = TextBox5.Text
             cam_sz = TextBox7.Text
             ' Both the device name and the WxH size must be set, otherwise the box is unchecked
@@ -1817,7 +1814,6 @@ Public Class Frm_View
 
                     'プロファイル番号を切り替える際に，変更された設定保存について確認する
                     Dim mes As String
-                    mes = ""
                     mes = "プロファイル番号[" & ApplicationCurrentProfile & "]の設定が変更されています。設定をファイルに保存しますか？"
                     mes = mes & vbCrLf & "(1)保存する場合は「はい(Y)」"
                     mes = mes & vbCrLf & "(2)保存せずキャッシュに反映する時は「いいえ(N)」"
@@ -1968,7 +1964,6 @@ Public Class Frm_View
         Dim new_no As Integer
         Dim init As Hashtable
 
-        Dim items As Integer = ComboBox2.Items.Count
         For i As Integer = 0 To ComboBox2.Items.Count - 1
             Dim item_no As Integer = ComboBox2.Items(i)
             If item_no > max_no Then

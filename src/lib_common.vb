@@ -18,7 +18,7 @@ Module lib_common
     Declare Auto Function GetPrivateProfileInt Lib "KERNEL32.DLL" (ByVal lpAppName As String, ByVal lpKeyName As String, ByVal nDefault As Integer, ByVal lpFileName As String) As Integer
     ' ブールから整数に変換
     Public Function bool2int(ByVal flag As Boolean) As Integer
-        Dim ret As Integer = 0#
+        Dim ret As Integer = 0
         If flag Then
             ret = 1
         End If
@@ -148,7 +148,7 @@ Module lib_common
             Return ret
         End If
 
-        res = 0#
+        res = 0
         sb = New StringBuilder
         ' Strings longer than 255 characters come back cut off, one slot being kept for the
         ' terminating null.
