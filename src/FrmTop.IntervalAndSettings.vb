@@ -68,11 +68,10 @@ Partial Public Class FrmTop
     Friend WithEvents CheckBox15 As System.Windows.Forms.CheckBox
 
     ''' <summary>
-    ''' Runs once per timer tick. Called with init_flag True, it only resets the static counters and
-    ''' the reference time, and captures nothing. The parameter hides the field of the same name, so
-    ''' the field, set when interval capture starts, is read as Me.init_flag.
+    ''' Runs once per timer tick. Called with reset_counters True, it only resets the static
+    ''' counters and the reference time, and captures nothing.
     ''' </summary>
-    Private Sub Snap_interval(Optional ByVal init_flag As Boolean = False)
+    Private Sub Snap_interval(Optional ByVal reset_counters As Boolean = False)
 
         Dim timestamp As String = ""
         Dim fname As String = ""
@@ -85,7 +84,7 @@ Partial Public Class FrmTop
         Static complete_sum As Integer = 0
         Static datum As Date = System.DateTime.Now
 
-        If init_flag = True Then
+        If reset_counters = True Then
             datum = n
             pause_flag = False
             drop_sum = 0
@@ -505,7 +504,7 @@ Partial Public Class FrmTop
     End Sub
 
     Private Sub TrackBar1_Scroll(ByVal sender As Object, ByVal e As System.EventArgs) Handles TrackBar1.Scroll
-        ' Label10.TextChanged is in TextBoxChanged's handler list, so changing the quality here
+        ' Label10.TextChanged is in SettingChanged's handler list, so changing the quality here
         ' also enables saving.
         Me.Label10.Text = Me.TrackBar1.Value.ToString
     End Sub
@@ -803,7 +802,7 @@ Partial Public Class FrmTop
 
     End Sub
 
-    Private Sub TextBoxChanged(ByVal sender As Object, ByVal e As System.EventArgs) _
+    Private Sub SettingChanged(ByVal sender As Object, ByVal e As System.EventArgs) _
         Handles NumericUpDown3.ValueChanged, _
         NumericUpDown4.ValueChanged, _
         NumericUpDown5.ValueChanged, _

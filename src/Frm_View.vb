@@ -1462,7 +1462,7 @@ Public Class Frm_View
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub TextBoxChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox1.TextChanged, TextBox4.TextChanged, TextBox2.TextChanged, TextBox3.TextChanged, RadioButton9.CheckedChanged, RadioButton12.CheckedChanged, RadioButton11.CheckedChanged, RadioButton10.CheckedChanged, RadioButton8.CheckedChanged, RadioButton7.CheckedChanged, RadioButton6.CheckedChanged, RadioButton5.CheckedChanged, RadioButton4.CheckedChanged, RadioButton3.CheckedChanged, RadioButton2.CheckedChanged, RadioButton1.CheckedChanged, NumericUpDown2.ValueChanged, NumericUpDown1.ValueChanged, CheckBox9.CheckedChanged, CheckBox8.CheckedChanged, CheckBox7.CheckedChanged, CheckBox6.CheckedChanged, CheckBox5.CheckedChanged, CheckBox4.CheckedChanged, CheckBox3.CheckedChanged, CheckBox2.CheckedChanged, CheckBox14.CheckedChanged, CheckBox1.CheckedChanged, TextBox7.TextChanged, TextBox5.TextChanged, Label10.TextChanged
+    Private Sub SettingChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox1.TextChanged, TextBox4.TextChanged, TextBox2.TextChanged, TextBox3.TextChanged, RadioButton9.CheckedChanged, RadioButton12.CheckedChanged, RadioButton11.CheckedChanged, RadioButton10.CheckedChanged, RadioButton8.CheckedChanged, RadioButton7.CheckedChanged, RadioButton6.CheckedChanged, RadioButton5.CheckedChanged, RadioButton4.CheckedChanged, RadioButton3.CheckedChanged, RadioButton2.CheckedChanged, RadioButton1.CheckedChanged, NumericUpDown2.ValueChanged, NumericUpDown1.ValueChanged, CheckBox9.CheckedChanged, CheckBox8.CheckedChanged, CheckBox7.CheckedChanged, CheckBox6.CheckedChanged, CheckBox5.CheckedChanged, CheckBox4.CheckedChanged, CheckBox3.CheckedChanged, CheckBox2.CheckedChanged, CheckBox14.CheckedChanged, CheckBox1.CheckedChanged, TextBox7.TextChanged, TextBox5.TextChanged, Label10.TextChanged
 
         ' flag_change_panel is False while a profile is being loaded, so only user edits mark the
         ' profile.
@@ -1849,7 +1849,7 @@ Public Class Frm_View
             End If
         End If
 
-        ' While this is False, TextBoxChanged ignores the change events raised by load_profile, so
+        ' While this is False, SettingChanged ignores the change events raised by load_profile, so
         ' loading does not mark the profile as modified.
         flag_change_panel = False
         If Not load_profile(no) Then
