@@ -432,9 +432,9 @@ Partial Public Class FrmTop
 
         Dim image_path As String = ""
 
-        Dim idx As Integer = CInt(Me.ComboBox2.SelectedItem)
+        Dim profile_no As Integer = CInt(Me.ComboBox2.SelectedItem)
 
-        Dim ht As Hashtable = CType(InitValue(idx), Hashtable)
+        Dim ht As Hashtable = CType(InitValue(profile_no), Hashtable)
 
         image_path = CStr(ht.Item("image.path.str"))
 

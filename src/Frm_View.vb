@@ -769,10 +769,10 @@ Public Class Frm_View
 
     Private Sub Snap()
 
-        Dim temp As String = ""
+        Dim timestamp As String = ""
         Dim fname As String = ""
         Dim d As Date
-        Dim bmp As System.Drawing.Bitmap = snap_image(temp, fname, d)
+        Dim bmp As System.Drawing.Bitmap = snap_image(timestamp, fname, d)
         ' The header text is prepended to the time-based name, e.g. "cam1_" gives "cam1_" followed
         ' by 17 digits.
         fname = Me.TextBox4.Text & fname
@@ -786,7 +786,7 @@ Public Class Frm_View
             Dim pos_place As Integer = get_place_pos()
 
             'イメージへのコンポーネント合成
-            compose_string(bmp, temp, str_camera, str_place, pos_timestamp, pos_camera, pos_place, New BorderStruct, New BorderStruct, New BorderStruct)
+            compose_string(bmp, timestamp, str_camera, str_place, pos_timestamp, pos_camera, pos_place, New BorderStruct, New BorderStruct, New BorderStruct)
 
             'モニタにイメージを新規表示
             Dim d_form As Frm_Image
@@ -834,10 +834,10 @@ Public Class Frm_View
     ''' <remarks></remarks>
     Private Sub Snap_interval()
 
-        Dim temp As String = ""
+        Dim timestamp As String = ""
         Dim fname As String = ""
         Dim d As Date
-        Dim bmp As System.Drawing.Bitmap = snap_image(temp, fname, d)
+        Dim bmp As System.Drawing.Bitmap = snap_image(timestamp, fname, d)
         fname = Me.TextBox4.Text & fname
 
         ' This flips on every tick so the LED alternates between two colours; after the first flip
@@ -862,7 +862,7 @@ Public Class Frm_View
             Dim pos_place As Integer = get_place_pos()
 
             'イメージへのコンポーネント合成
-            compose_string(bmp, temp, str_camera, str_place, pos_timestamp, pos_camera, pos_place, New BorderStruct, New BorderStruct, New BorderStruct)
+            compose_string(bmp, timestamp, str_camera, str_place, pos_timestamp, pos_camera, pos_place, New BorderStruct, New BorderStruct, New BorderStruct)
 
             Dim img_format As String = "JPG"
             If ComboBox1.SelectedIndex >= 0 Then
@@ -905,16 +905,16 @@ Public Class Frm_View
         Dim flag As Boolean = False
 
         Dim error_count As Integer = 0
-        Dim error_color As Integer = 20
+        Dim margin_rgb As Integer = 20
         ' Each channel may differ by up to 20 inclusive; 21 in any channel makes the colours
         ' differ.
-        If Math.Abs(CInt(i_src.R) - CInt(i_dis.R)) > error_color Then
+        If Math.Abs(CInt(i_src.R) - CInt(i_dis.R)) > margin_rgb Then
             error_count += 1
         End If
-        If Math.Abs(CInt(i_src.G) - CInt(i_dis.G)) > error_color Then
+        If Math.Abs(CInt(i_src.G) - CInt(i_dis.G)) > margin_rgb Then
             error_count += 1
         End If
-        If Math.Abs(CInt(i_src.B) - CInt(i_dis.B)) > error_color Then
+        If Math.Abs(CInt(i_src.B) - CInt(i_dis.B)) > margin_rgb Then
             error_count += 1
         End If
         If error_count = 0 Then
@@ -1317,11 +1317,9 @@ Public Class Frm_View
 
         If key <> "" Then
             Dim init As ComposeStringStruct
-            Dim temp As ComposeStringStruct
             ' A missing key yields an empty struct with no font, so the dialog keeps its previous
             ' font.
-            temp = ComposeString(key)
-            init = temp
+            init = ComposeString(key)
             fnt = init.font
             fnt_color = init.color
 
@@ -1361,9 +1359,9 @@ Public Class Frm_View
             ' Both the device name and the WxH size must be set, otherwise the box is unchecked
             ' and nothing connects.
             If cam_name <> "" And cam_sz <> "" Then
-                Dim temp As String
-                temp = ""
-                flag = connect_device(cam_name, cam_sz, temp)
+                Dim err_str As String
+                err_str = ""
+                flag = connect_device(cam_name, cam_sz, err_str)
                 If Not flag Then
                     'デバイス選択不正
                     Me.frm_pic.mGrp = Nothing
