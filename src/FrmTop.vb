@@ -659,9 +659,10 @@ Partial Public Class FrmTop
     ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
     '   文字列の位置を取得する
     '   p1.．．TopLeft
-    '   p2.．．TopRight
-    '   p3.．．BottumLeft
-    '   p4.．．BottumRight
+    '   p2.．．BottomLeft
+    '   p3.．．TopRight
+    '   p4.．．BottomRight
+    '   p5.．．Center
     ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
     Public Function string_position(ByVal flag As Boolean, ByVal p1 As Boolean, ByVal p2 As Boolean, ByVal p3 As Boolean, ByVal p4 As Boolean, ByVal p5 As Boolean) As Integer
         ' 0 means no text: either display is off or no position button is checked. The first
@@ -746,7 +747,7 @@ Partial Public Class FrmTop
         Return string_position(Me.CheckBox5.Checked, Me.RadioButton1.Checked, Me.RadioButton2.Checked, Me.RadioButton3.Checked, Me.RadioButton4.Checked, Me.RadioButton14.Checked)
     End Function
     Public Function get_place_pos() As Integer
-        Return string_position(Me.CheckBox6.Checked, Me.RadioButton9.Checked, Me.RadioButton10.Checked, Me.RadioButton11.Checked, Me.RadioButton12.Checked, Me.Radiobutton15.Checked)
+        Return string_position(Me.CheckBox6.Checked, Me.RadioButton9.Checked, Me.RadioButton10.Checked, Me.RadioButton11.Checked, Me.RadioButton12.Checked, Me.RadioButton15.Checked)
     End Function
 
     Public Function get_timestamp_border() As BorderStruct

@@ -1,6 +1,6 @@
 Imports System.Drawing.Imaging
 
-''' <summary>The rules the jobs rest on: turning and flipping, text positions, saving pictures, fonts as text and stamping text.</summary>
+''' <summary>The rules behind each picture: turning and flipping, text positions, saving pictures, fonts as text and stamping text.</summary>
 Public Class RulesTests
     Inherits ProgramTest
 
