@@ -114,7 +114,7 @@ Partial Public Class FrmTop
 
                     ' 初期画面として保存
                     If True = Me.init_flag Then
-                        Me.bmp_start = New Bitmap(bmp)
+                        Me.bmp_start = CType(bmp.Clone(), Bitmap)
                         Me.init_flag = False
 
                     Else

@@ -74,7 +74,7 @@ Public Class CameraTests
 
     <Fact()>
     Public Sub IntervalCaptureSavesIntoHourFoldersAndCounts()
-        WriteCameraProfile("capture.interval.int", 200, "image.format.str", "PNG")
+        WriteCameraProfile("capture.interval.int", 200, "image.format.str", "PNG", "image.rotate.int", 1)
         Dim top As FrmTop = StartTop()
         top.Button10.PerformClick()
         top.CheckBox10.Checked = True
@@ -94,6 +94,12 @@ Public Class CameraTests
         Assert.Contains(Color.LightYellow, leds)
         Dim hourFolder As String = Path.Combine(Folder, "pics", Now.ToString("yyyyMMdd"), Now.ToString("HH"))
         Assert.True(PicturesIn(hourFolder).Length >= 3)
+        ' The 90° turn of the profile stands in every saved picture.
+        For Each picture As String In PicturesIn(hourFolder)
+            Using shot As Image = Image.FromFile(picture)
+                Assert.True(shot.Height > shot.Width, picture)
+            End Using
+        Next
 
         top.TextBox1.Text = ""
         Assert.True(PumpUntil(Function() stat.drop_sum >= 2))
